@@ -4,6 +4,14 @@ Partial Friend NotInheritable Class clspProduct
 
 #Region " SELECT Methods "
 
+    ' Accepts only column names, brackets, dots, commas and sort keywords in an ORDER BY clause
+    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\., ]*$") Then
+            Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
+        End If
+        Return strOrderBy
+    End Function
+
     ''' Returns a DataSet containing all record data for the given parameter values.
     ''' A System.Data.SqlClient.SqlConnection object.
     ''' A System.Data.SqlClient.SqlTransaction object, or Nothing.
@@ -142,6 +150,43 @@ Partial Friend NotInheritable Class clspProduct
             Throw New System.ApplicationException("clspProduct.GetRecord: Error retrieving data from table ""pProduct"": " & exExcept.Message, exExcept)
         End Try
     End Function ' GetRecordLike
+
+    ''' Returns a DataSet of the products that match every parameter, sorted by strOrderBy. A
+    ''' String value is compared with LIKE, any other value with =.
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As DataSet
+        Dim strSQLFilters As New List(Of String)
+        Dim strSQL As String
+        Try
+            For Each spParam As SqlParameter In aspParams
+                If spParam.ParameterName.StartsWith("@") = False Then
+                    Throw New System.ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
+                ElseIf TypeOf (spParam.Value) Is String Then
+                    strSQLFilters.Add("[" & spParam.ParameterName.Trim("@"c) & "] LIKE " & spParam.ParameterName)
+                Else
+                    strSQLFilters.Add("[" & spParam.ParameterName.Trim("@"c) & "] = " & spParam.ParameterName)
+                End If
+            Next
+            strSQL = "SELECT [ProductID], [ProductCode], [ProductName], [ProductDescription], [ProductCategory], [ProductIsSerial], [ProductIsActive], [ProductCreated], [ProductModified] FROM [pProduct]"
+            If strSQLFilters.Count > 0 Then strSQL &= " WHERE " & Join(strSQLFilters.ToArray, " AND ")
+            strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
+
+            Using cnWorking As New SqlConnection(g_strConnectionString)
+                cnWorking.Open()
+                Using scWorking As New SqlCommand(strSQL, cnWorking)
+                    scWorking.Parameters.AddRange(aspParams)
+                    Using daWorking As New SqlDataAdapter(scWorking)
+                        GetDataSetLikeSort = New DataSet
+                        daWorking.Fill(GetDataSetLikeSort, "pProduct")
+                    End Using
+                End Using
+                cnWorking.Close()
+            End Using
+        Catch ex As System.Threading.ThreadAbortException
+            Throw
+        Catch ex As Exception
+            Throw New System.ApplicationException("clspProduct.GetDataSetLikeSort: Error retrieving data from table ""pProduct"": " & ex.Message, ex)
+        End Try
+    End Function
 
 #End Region ' SELECT Methods
 

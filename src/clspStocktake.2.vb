@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clspStocktake
 
 #Region "Update Methods"
 
-    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, _
                             ByVal guidStocktakeID As System.Guid, _
                             ByVal strStocktakeLocation As String, _
                             ByVal strStocktakeProductNumber As String, _
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clspStocktake
 
     End Sub
 
-    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, _
                             ByVal guidStocktakeID As System.Guid, _
                             ByVal ParamArray aspParams As SqlParameter())
 
@@ -135,7 +135,7 @@ Partial Friend NotInheritable Class clspStocktake
 
     End Sub
 
-    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, _
                             ByVal stTransaction As SqlTransaction, _
                             ByVal guidStocktakeID As System.Guid, _
                             ByVal strStocktakeLocation As String, _
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clspStocktake
 
     End Sub
 
-    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, _
                             ByVal stTransaction As SqlTransaction, _
                             ByVal guidStocktakeID As System.Guid, _
                             ByVal ParamArray aspParams As SqlParameter())

@@ -6,7 +6,30 @@ Partial Friend NotInheritable Class clspStocktake
         Dim strSQL As String = Nothing
 
         If blnDate Then
-
+            ' As the Else branch, plus whole days: from the start of dtFrom up to, not including,
+            ' the start of the day after dtTo.
+            strSQL = "SELECT pStocktake.StocktakeID, " & _
+                                "pUser.UserName, " & _
+                                "pStocktake.StocktakeLocation, " & _
+                                "pStocktake.StocktakeProductNumber, " & _
+                                "pStocktake.StocktakeSerialNumber, " & _
+                                "pStocktake.StocktakeQuantity, " & _
+                                "pStocktake.StocktakeCreatedDate, " & _
+                                "pStocktake.StocktakeModifiedDate, " & _
+                                "pStocktake.UserID, " & _
+                                "pStocktake.StocktakeGroupID, " & _
+                                "pStocktake.StocktakeIsActive " & _
+              "FROM pStocktake " & _
+              "INNER JOIN pUser ON pStocktake.UserID = pUser.UserID " & _
+              "WHERE (pStocktake.StocktakeLocation LIKE @StocktakeLocation) " & _
+              "AND (pStocktake.StocktakeProductNumber LIKE @StocktakeProductNumber) " & _
+              "AND (pStocktake.StocktakeSerialNumber LIKE @StocktakeSerialNumber) " & _
+              "AND (pStocktake.StocktakeIsActive = @StocktakeIsActive) " & _
+              "AND (pStocktake.StocktakeCreatedDate >= @DateFrom) " & _
+              "AND (pStocktake.StocktakeCreatedDate < @DateTo) " & _
+              "ORDER BY pStocktake.StocktakeLocation, " & _
+              "pStocktake.StocktakeProductNumber, " & _
+              "pStocktake.StocktakeSerialNumber"
         Else
             ' The INNER JOIN drops any count whose UserID has no matching pUser row.
             strSQL = "SELECT pStocktake.StocktakeID, " & _
@@ -46,6 +69,7 @@ Partial Friend NotInheritable Class clspStocktake
                 .Parameters.AddWithValue("@StocktakeSerialNumber", strSerialNumber).Value = "%" & strSerialNumber & "%"
                 ' Only active counts are returned.
                 .Parameters.AddWithValue("@StocktakeIsActive", True).Value = True
+                If blnDate Then .Parameters.AddWithValue("@DateFrom", dtFrom.Date) : .Parameters.AddWithValue("@DateTo", dtTo.Date.AddDays(1))
             End With
 
             Dim dsTemp As New System.Data.DataSet

@@ -168,7 +168,7 @@ Public Class frmMainMenu
                     Select Case e.Item.Key
                         Case "Picking View"
                             frm = New frmPickingView
-                            frm.MdiParent = Me
+                            frm.TopLevel = False
                             ' Places the child inside the right pane beside the explorer bar.
                             frm.Parent = SplitContainer1.Panel2
                             m_ChildFormNumber = m_ChildFormNumber + 1
@@ -176,21 +176,21 @@ Public Class frmMainMenu
                             frm.Show()
                         Case "Delivery View"
                             frm = New frmDeliveryView
-                            frm.MdiParent = Me
+                            frm.TopLevel = False
                             frm.Parent = SplitContainer1.Panel2
                             m_ChildFormNumber = m_ChildFormNumber + 1
                             frm.Text = "Window " & CStr(m_ChildFormNumber)
                             frm.Show()
                         Case "Stocktake View"
                             frm = New frmStocktakeView
-                            frm.MdiParent = Me
+                            frm.TopLevel = False
                             frm.Parent = SplitContainer1.Panel2
                             m_ChildFormNumber = m_ChildFormNumber + 1
                             frm.Text = "Window " & CStr(m_ChildFormNumber)
                             frm.Show()
                         Case "Product List"
                             frm = New frmProductView
-                            frm.MdiParent = Me
+                            frm.TopLevel = False
                             frm.Parent = SplitContainer1.Panel2
                             m_ChildFormNumber = m_ChildFormNumber + 1
                             frm.Text = "Window " & CStr(m_ChildFormNumber)
@@ -213,7 +213,7 @@ Public Class frmMainMenu
             m_ChildFormNumber = 0
         Next
         frm = New frmImportView
-        frm.MdiParent = Me
+        frm.TopLevel = False
         frm.Parent = SplitContainer1.Panel2
         m_ChildFormNumber = m_ChildFormNumber + 1
         frm.Text = "Window " & CStr(m_ChildFormNumber)
@@ -291,7 +291,7 @@ Public Class frmMainMenu
     ''' <summary>
     ''' Returns an empty string when the dialog is cancelled.
     ''' </summary>
-    Private Function GetImportFile() As String
+    Friend Function GetImportFile() As String
         Dim fd As New OpenFileDialog
         GetImportFile = ""
         fd.Filter = "csv files (*.csv)|*.csv|All files (*.*)|*.*"
