@@ -7,8 +7,6 @@ Namespace Infragistics.Win.UltraWinExplorerBar
         Inherits UserControl
         Implements ISupportInitialize
 
-        Private m_initializing As Boolean
-
         Public Event ItemClick(sender As Object, e As ItemEventArgs)
 
         Public ReadOnly Property Groups As New List(Of UltraExplorerBarGroup)
@@ -21,17 +19,11 @@ Namespace Infragistics.Win.UltraWinExplorerBar
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-            m_initializing = True
         End Sub
 
+        ' The designer adds the groups between BeginInit and EndInit.
         Public Sub EndInit() Implements ISupportInitialize.EndInit
-            m_initializing = False
             ShowGroups()
-        End Sub
-
-        Protected Overrides Sub OnHandleCreated(e As EventArgs)
-            MyBase.OnHandleCreated(e)
-            If Not m_initializing AndAlso Controls.Count = 0 Then ShowGroups()
         End Sub
 
         ' Builds the headers and item buttons of the visible groups, top to bottom.

@@ -117,6 +117,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Private ReadOnly m_textBox As New TextBox With {.Dock = DockStyle.Fill}
         Private ReadOnly m_checkBox As New CheckBox With {.Dock = DockStyle.Fill, .Visible = False}
         Private m_row As UltraGridRow
+        Private m_isBoolean As Boolean
 
         Public Sub New()
             Controls.Add(m_textBox)
@@ -127,7 +128,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Public Overrides Property Text As String
             Get
-                If m_checkBox.Visible Then Return m_checkBox.Checked.ToString()
+                If m_isBoolean Then Return m_checkBox.Checked.ToString()
                 Return m_textBox.Text
             End Get
             Set(value As String)
@@ -140,8 +141,9 @@ Namespace Infragistics.Win.UltraWinGrid
         Friend Sub Attach(row As UltraGridRow)
             m_row = row
             If row Is Nothing OrElse Not row.DataRow.Table.Columns.Contains(ColumnKey) Then Return
-            m_checkBox.Visible = row.DataRow.Table.Columns(ColumnKey).DataType Is GetType(Boolean)
-            m_textBox.Visible = Not m_checkBox.Visible
+            m_isBoolean = row.DataRow.Table.Columns(ColumnKey).DataType Is GetType(Boolean)
+            m_checkBox.Visible = m_isBoolean
+            m_textBox.Visible = Not m_isBoolean
             Dim value As Object = row.DataRow(ColumnKey)
             Text = If(value Is DBNull.Value, "", value.ToString())
         End Sub

@@ -35,6 +35,7 @@ Namespace Infragistics.Win.UltraWinGrid
             AddHandler m_view.CellValueChanged, AddressOf View_CellValueChanged
             AddHandler m_view.CurrentCellChanged, AddressOf View_CurrentCellChanged
             AddHandler m_view.CellDoubleClick, AddressOf View_CellDoubleClick
+            AddHandler m_view.CellBeginEdit, AddressOf View_CellBeginEdit
             AddHandler m_view.DataError, Sub(sender, e) e.ThrowException = False
         End Sub
 
@@ -189,6 +190,11 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Private Sub View_CurrentCellChanged(sender As Object, e As EventArgs)
             If Not m_filling Then m_activeRow = RowOf(m_view.CurrentRow)
+        End Sub
+
+        ' The rows of a band with an edit template are edited there only.
+        Private Sub View_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+            e.Cancel = DisplayLayout.Bands.Count > 0 AndAlso DisplayLayout.Bands(0).RowEditTemplate IsNot Nothing
         End Sub
 
         ' Double-clicking a row opens the band's edit template on it.

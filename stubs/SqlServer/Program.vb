@@ -21,24 +21,14 @@ Module Program
         Dim connectionString = New SqliteConnectionStringBuilder With {
             .DataSource = databaseFile, .DefaultTimeout = 30}.ToString()
 
-        If Not File.Exists(databaseFile) Then
-            Try
-                Using db As New SqliteConnection(connectionString)
-                    db.Open()
-                    Using cmd = db.CreateCommand()
-                        cmd.CommandText = File.ReadAllText(args(2))
-                        cmd.ExecuteNonQuery()
-                    End Using
-                End Using
-            Catch
-                SqliteConnection.ClearAllPools()
-                File.Delete(databaseFile)
-                Throw
-            End Try
-        End If
-
         Dim listener As New TcpListener(IPAddress.Loopback, port)
-        listener.Start()
+        Try
+            If Not File.Exists(databaseFile) Then CreateDatabase(connectionString, databaseFile, args(2))
+            listener.Start()
+        Catch ex As Exception
+            Console.Error.WriteLine("SqlServer stand-in: " & ex.Message)
+            Return 1
+        End Try
         Console.WriteLine("listening on 127.0.0.1:" & port)
         Dim spid = 50
         Do
@@ -49,5 +39,23 @@ Module Program
             worker.Start()
         Loop
     End Function
+
+    ' Runs the whole schema file on a new database; a failed attempt leaves no file behind.
+    Private Sub CreateDatabase(connectionString As String, databaseFile As String, schemaFile As String)
+        Dim schema = File.ReadAllText(schemaFile)
+        Try
+            Using db As New SqliteConnection(connectionString)
+                db.Open()
+                Using cmd = db.CreateCommand()
+                    cmd.CommandText = schema
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+        Catch
+            SqliteConnection.ClearAllPools()
+            File.Delete(databaseFile)
+            Throw
+        End Try
+    End Sub
 
 End Module

@@ -41,7 +41,8 @@ Class TdsSession
     Private db As SqliteConnection
     Private tx As SqliteTransaction
     Private txId As Long
-    Private packetSize As Integer = 4096
+    Private packetSize As Integer = 4096         ' used for replies
+    Private newPacketSize As Integer = 4096      ' asked for at login, used after the login reply
     Private ReadOnly outBuf As New MemoryStream()
     Private ReadOnly w As BinaryWriter
 
@@ -61,9 +62,9 @@ Class TdsSession
                 Dim type, status As Byte
                 Dim p = ReadMessage(type, status)
                 If p Is Nothing Then Exit Do
-                If (status And &H8) <> 0 Then EndTransaction(False) ' RESETCONNECTION
                 outBuf.SetLength(0)
                 Try
+                    If (status And &H8) <> 0 Then EndTransaction(False) ' RESETCONNECTION
                     Select Case type
                         Case &H12 : WritePrelogin()
                         Case &H10 : Login(p)
@@ -86,8 +87,12 @@ Class TdsSession
         Catch ex As Exception
             Console.Error.WriteLine("connection " & spid & ": " & ex.ToString())
         Finally
-            EndTransaction(False)
-            db?.Dispose()
+            Try
+                tx?.Dispose() ' rolls back what the client left open
+                db?.Dispose()
+            Catch ex As Exception
+                Console.Error.WriteLine("connection " & spid & ": " & ex.Message)
+            End Try
             client.Close()
         End Try
     End Sub
@@ -144,8 +149,6 @@ Class TdsSession
     End Sub
 
     ' ---- login ----
-
-    Private newPacketSize As Integer = 4096
 
     Private Sub WritePrelogin()
         ' VERSION, ENCRYPTION (not supported), INSTOPT, THREADID (empty), MARS (off)
@@ -446,8 +449,8 @@ Class TdsSession
     Private Shared Function Decode(type As Byte, b As Byte(), scale As Integer) As Object
         If b Is Nothing Then Return DBNull.Value
         Select Case type
-            Case &H30, &H32, &H34, &H38, &H7F, &H26, &H68       ' integers and bits
-                Return LittleEndian(b, 0, b.Length, signed:=True)
+            Case &H30, &H32, &H34, &H38, &H7F, &H26, &H68       ' integers (tinyint is unsigned) and bits
+                Return LittleEndian(b, 0, b.Length, signed:=b.Length > 1)
             Case &H24
                 Return New Guid(b).ToString("D").ToUpperInvariant()
             Case &H3B, &H3E, &H6D

@@ -1,0 +1,78 @@
+Public Class ViewTests
+    Private ReadOnly m_guidAdmin As Guid
+
+    Public Sub New()
+        Connect()
+        m_guidAdmin = clspUser.GetID("admin", "admin")
+    End Sub
+
+    <Fact>
+    Public Sub PickingViewFiltersByOrderAndWholeDays()
+        Dim strOrder As String = Unique("ORD")
+        clspPicking.Insert(strOrder & "A", "P1", "S1", 2, Today.AddDays(-3).AddHours(23.5), Now, m_guidAdmin, Nothing)
+        clspPicking.Insert(strOrder & "B", "P2", "S2", 1, Today.AddHours(23.5), Now, m_guidAdmin, Nothing)
+        Using frm As New frmPickingView
+            frm.Show()
+            frm.txtOrderNumber.Text = strOrder
+            frm.btnSearch.PerformClick()
+            Assert.Equal(2, Shown(frm.dg).Count)
+            Assert.Equal("admin", Shown(frm.dg)(0)("UserName"))
+            frm.chkSearchDate.Checked = True
+            frm.dtDateFrom.Value = Today.AddDays(-3)
+            frm.dtDateTo.Value = Today.AddDays(-1)
+            frm.btnSearch.PerformClick()
+            Assert.Equal(strOrder & "A", Shown(frm.dg).Cast(Of DataRow).Single()("PickingOrderNumber"))
+            frm.dtDateFrom.Value = Today
+            frm.dtDateTo.Value = Now
+            frm.btnSearch.PerformClick()
+            Assert.Equal(strOrder & "B", Shown(frm.dg).Cast(Of DataRow).Single()("PickingOrderNumber"))
+            frm.txtOrderNumber.Text = Unique("NONE")
+            frm.btnSearch.PerformClick()
+            Assert.Empty(Shown(frm.dg))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryViewFiltersByConNoteAndDate()
+        Dim strCon As String = Unique("CON")
+        Dim strSQL As String = "INSERT INTO pDelivery (DeliveryID, DeliveryConNumber, DeliveryOrderNumber, DeliveryCreatedDate, UserID) VALUES (@ID, @Con, @Order, @Date, @User)"
+        Execute(strSQL, New SqlParameter("@ID", Guid.NewGuid), New SqlParameter("@Con", strCon & "1"), New SqlParameter("@Order", "O1"), New SqlParameter("@Date", Today.AddDays(-10)), New SqlParameter("@User", m_guidAdmin))
+        Execute(strSQL, New SqlParameter("@ID", Guid.NewGuid), New SqlParameter("@Con", strCon & "2"), New SqlParameter("@Order", "O2"), New SqlParameter("@Date", Now), New SqlParameter("@User", m_guidAdmin))
+        Using frm As New frmDeliveryView
+            frm.Show()
+            frm.txtConnoteNumber.Text = strCon
+            frm.btnSearch.PerformClick()
+            Assert.Equal(2, Shown(frm.dg).Count)
+            Assert.Equal("Scanned By", frm.dg.DisplayLayout.Bands(0).Columns("UserName").Header.Caption)
+            Assert.True(frm.dg.DisplayLayout.Bands(0).Columns("DeliveryID").Hidden)
+            frm.chkSearchDate.Checked = True
+            frm.dtDateFrom.Value = Today.AddDays(-1)
+            frm.dtDateTo.Value = Today
+            frm.btnSearch.PerformClick()
+            Assert.Equal(strCon & "2", Shown(frm.dg).Cast(Of DataRow).Single()("DeliveryConNumber"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StocktakeViewShowsActiveCountsAndDrawsThoseWithoutSerialBlue()
+        Dim strLocation As String = Unique("LOC")
+        clspStocktake.Insert(strLocation, "P1", "S1", 5, Today.AddDays(-5), Now, m_guidAdmin, Nothing, True)
+        clspStocktake.Insert(strLocation, "P2", "", 3, Now, Now, m_guidAdmin, Nothing, True)
+        clspStocktake.Insert(strLocation, "P3", "S3", 1, Now, Now, m_guidAdmin, Nothing, False)
+        Using frm As New frmStocktakeView
+            Dim dctColours As New Dictionary(Of String, Color)
+            AddHandler frm.dg.InitializeRow, Sub(sender, e) dctColours(CStr(e.Row.Cells("StocktakeProductNumber").Value)) = e.Row.CellAppearance.ForeColor
+            frm.Show()
+            frm.txtLocation.Text = strLocation
+            frm.btnSearch.PerformClick()
+            Assert.Equal({"P1", "P2"}, Shown(frm.dg).Cast(Of DataRow).Select(Function(r) CStr(r("StocktakeProductNumber"))).ToArray())
+            Assert.Equal(Color.Blue, dctColours("P2"))
+            Assert.NotEqual(Color.Blue, dctColours("P1"))
+            frm.chkSearchDate.Checked = True
+            frm.dtDateFrom.Value = Today
+            frm.dtDateTo.Value = Today
+            frm.btnSearch.PerformClick()
+            Assert.Equal("P2", Shown(frm.dg).Cast(Of DataRow).Single()("StocktakeProductNumber"))
+        End Using
+    End Sub
+End Class
