@@ -144,7 +144,7 @@ Public Class frmProductView
                 Me.dg.ActiveRow.Cells("ProductID").Value = ProductID
                 Me.ugcpProductID.Update()
                 ' Both timestamp arguments take the current local time.
-                clspProduct.Insert(ProductCode, ProductName, ProductDescription, ProductCategory, ProductIsSerial, ProductIsActive, Now(), Now)
+                clspProduct.Insert(ProductID, ProductCode, ProductName, ProductDescription, ProductCategory, ProductIsSerial, ProductIsActive, Now(), Now)
             Else
                 ProductID = New Guid(Me.ugcpProductID.Text)
                 clspProduct.Update(ProductID, ProductCode, ProductName, ProductDescription, ProductCategory, ProductIsSerial, ProductIsActive, Now(), Now)

@@ -86,7 +86,7 @@ Public Class frmUser
 
                 dg.ActiveRow.Cells("UserID").Value = UserID
                 ugcpUserID.Update()
-                clspUser.Insert(user, pswd, isactive)
+                clspUser.Insert(UserID, user, pswd, isactive)
 
             Else
                 UserID = New Guid(ugcpUserID.Text)
