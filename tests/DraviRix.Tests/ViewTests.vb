@@ -75,4 +75,60 @@ Public Class ViewTests
             Assert.Equal("P2", Shown(frm.dg).Cast(Of DataRow).Single()("StocktakeProductNumber"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ProductViewAddsThroughTheTemplateAndRefusesABlankName()
+        Dim strCode As String = Unique("BC")
+        clspProduct.Insert(strCode & "X", "Other", "Box", "Cat", False, True, Now, Now)
+        Dim strMessage As String = Nothing
+        Using frm As New frmProductView
+            frm.Show()
+            frm.txtBarcode.Text = strCode
+            frm.btnSearch.PerformClick()
+            Assert.Single(Shown(frm.dg))
+            Drive(Sub() FindButton(frm.dg, "New Product").PerformClick(),
+                  Function()
+                      If Not frm.dgEdit.Visible Then Return False
+                      frm.ugcpProductCode.Text = strCode & "N"
+                      frm.ugcpProductDescription.Text = "Carton"
+                      frm.ugcpProductCategory.Text = "Cat"
+                      frm.btnTemplateOk.PerformClick()
+                      Return True
+                  End Function,
+                  Function()
+                      strMessage = TakeMessage()
+                      Return strMessage IsNot Nothing
+                  End Function,
+                  Function()
+                      frm.ugcpProductName.Text = "New"
+                      frm.btnTemplateOk.PerformClick()
+                      Return True
+                  End Function)
+            Assert.Equal("Prodcut name  can not be blank...", strMessage)
+            Dim drNew As DataRow = Shown(frm.dg).Cast(Of DataRow).Single(Function(r) CStr(r("ProductCode")) = strCode & "N")
+            Assert.Equal(clspProduct.GetProductIDByBarcode(strCode & "N"), drNew("ProductID"))
+            frm.btnSearch.PerformClick()
+            Assert.Equal(2, Shown(frm.dg).Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportAddsNewProductsAndUpdatesTheOneWhoseBarcodeExists()
+        Dim strCode As String = Unique("IMP")
+        clspProduct.Insert(strCode & "1", "Old", "Old", "Old", False, True, Now, Now)
+        Dim strFile As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(strFile, {"ProductCode,ProductName,ProductDescription,ProductCategory,ProductIsSerial",
+                                        strCode & "1,New1,D1,C1,True", strCode & "2,New2,D2,C2,False", strCode & "3,New3,D3,C3,False"})
+        Using frmMain As New frmMainMenu
+            frmMain.Show()
+            frmMain.ImportProductsToolStripMenuItem.PerformClick()
+            Dim frmImport As frmImportView = frmMain.SplitContainer1.Panel2.Controls.OfType(Of frmImportView).Single()
+            frmImport.ImportFile(strFile)
+            Assert.Equal("2 products added, 1 updated", frmImport.lblResult.Text)
+            Assert.False(frmMain.pbImport.Visible)
+        End Using
+        Dim dts As DataSet = clspProduct.GetDataSetLikeSort("ProductCode", New SqlParameter("@ProductCode", strCode & "%"))
+        Assert.Equal({"New1", "New2", "New3"}, dts.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ProductName"))).ToArray())
+        Assert.True(CBool(dts.Tables(0).Rows(0)("ProductIsSerial")))
+    End Sub
 End Class
