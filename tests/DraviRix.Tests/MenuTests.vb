@@ -86,4 +86,31 @@ Public Class MenuTests
         Assert.Contains(guidLabel.ToString(), IO.File.ReadAllText(strDataFile), StringComparison.OrdinalIgnoreCase)
         Assert.Contains("printed " & g_strCartonLabel, IO.File.ReadAllText(Environment.GetEnvironmentVariable("BARTENDER_LOG")))
     End Sub
+
+    <Fact>
+    Public Sub LabelFileChosenThroughTheDialogIsKeptInTheSetting()
+        Dim strLabel As String = IO.Path.Combine(IO.Path.GetTempPath(), Unique("carton") & ".btw")
+        IO.File.WriteAllText(strLabel, "")
+        Dim strChosen As String = Nothing
+        Drive(Sub() strChosen = New clsBartender().FindLabelPath("Select Label", IO.Path.GetTempPath(), "CartonLabel"),
+              Function()
+                  Dim frm As Form = OpenForm("Select Label")
+                  If frm Is Nothing Then Return False
+                  FindCombo(frm).Text = strLabel
+                  FindButton(frm, "Open").PerformClick()
+                  Return True
+              End Function)
+        Assert.Equal(strLabel, strChosen)
+        Assert.Equal(strLabel, clsAppConfigSettings.ReadSetting("CartonLabel"))
+    End Sub
+
+    ' The file dialog's file name box: its one editable combo box.
+    Private Shared Function FindCombo(ctl As Control) As ComboBox
+        For Each child As Control In ctl.Controls
+            If TypeOf child Is ComboBox AndAlso CType(child, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then Return CType(child, ComboBox)
+            FindCombo = FindCombo(child)
+            If FindCombo IsNot Nothing Then Exit Function
+        Next
+        Return Nothing
+    End Function
 End Class
