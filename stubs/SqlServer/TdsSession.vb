@@ -1,6 +1,6 @@
 ' Stand-in for Microsoft SQL Server, used to run DraviRix on machines without one.
 ' One client connection: reads TDS 7.4 requests (PRELOGIN, LOGIN7, SQL batch, RPC
-' sp_executesql, attention, transaction manager) and answers them from SQLite.
+' sp_executesql, attention) and answers them from SQLite.
 Imports System.Globalization
 Imports System.IO
 Imports System.Net.Sockets
@@ -39,8 +39,6 @@ Class TdsSession
     Private ReadOnly connectionString As String
     Private ReadOnly spid As Integer
     Private db As SqliteConnection
-    Private tx As SqliteTransaction
-    Private txId As Long
     Private packetSize As Integer = 4096         ' used for replies
     Private newPacketSize As Integer = 4096      ' asked for at login, used after the login reply
     Private ReadOnly outBuf As New MemoryStream()
@@ -64,13 +62,11 @@ Class TdsSession
                 If p Is Nothing Then Exit Do
                 outBuf.SetLength(0)
                 Try
-                    If (status And &H8) <> 0 Then EndTransaction(False) ' RESETCONNECTION
                     Select Case type
                         Case &H12 : WritePrelogin()
                         Case &H10 : Login(p)
                         Case &H1 : RunStatements(BatchText(p), Nothing, False)
                         Case &H3 : Rpc(p)
-                        Case &HE : TransactionRequest(p)
                         Case &H6 : WriteDone(DoneToken, DoneAttn, 0, 0)
                         Case Else : Throw New NotSupportedException("TDS packet type " & type & " is not supported")
                     End Select
@@ -88,7 +84,6 @@ Class TdsSession
             Console.Error.WriteLine("connection " & spid & ": " & ex.ToString())
         Finally
             Try
-                tx?.Dispose() ' rolls back what the client left open
                 db?.Dispose()
             Catch ex As Exception
                 Console.Error.WriteLine("connection " & spid & ": " & ex.Message)
@@ -220,27 +215,6 @@ Class TdsSession
         RunStatements(sql, parameters, True)
     End Sub
 
-    Private Sub TransactionRequest(p As Byte())
-        Dim request = BitConverter.ToUInt16(p, BitConverter.ToInt32(p, 0))
-        Select Case request
-            Case 5 ' TM_BEGIN_XACT
-                If tx Is Nothing Then tx = db.BeginTransaction()
-                txId += 1
-                WriteEnvChange(8, BVarbyte(BitConverter.GetBytes(txId)), {0})
-            Case 7, 8 ' TM_COMMIT_XACT, TM_ROLLBACK_XACT
-                EndTransaction(request = 7)
-                WriteEnvChange(CByte(If(request = 7, 9, 10)), {0}, BVarbyte(BitConverter.GetBytes(txId)))
-        End Select
-        WriteDone(DoneToken, 0, 0, 0)
-    End Sub
-
-    Private Sub EndTransaction(commit As Boolean)
-        If tx Is Nothing Then Return
-        If commit Then tx.Commit() Else tx.Rollback()
-        tx.Dispose()
-        tx = Nothing
-    End Sub
-
     ' ---- running SQL ----
 
     ' Runs the statements and writes their results; inProc when called through sp_executesql.
@@ -251,7 +225,6 @@ Class TdsSession
         Try
             Using cmd = db.CreateCommand()
                 cmd.CommandText = sql
-                cmd.Transaction = tx
                 If parameters IsNot Nothing Then cmd.Parameters.AddRange(parameters)
                 Using reader = cmd.ExecuteReader()
                     Dim lastStatus As Long = -1
@@ -387,99 +360,40 @@ Class TdsSession
     Private Shared Function ReadValue(p As Byte(), ByRef pos As Integer) As Object
         Dim type = p(pos)
         pos += 1
-        Dim scale = 0
         Dim length As Integer
         Select Case type
-            Case &H1F : Return DBNull.Value                      ' NULLTYPE
-            Case &H30, &H32 : length = 1                         ' INT1, BIT
-            Case &H34 : length = 2                               ' INT2
-            Case &H38, &H3A, &H3B, &H7A : length = 4             ' INT4, DATETIM4, FLT4, MONEY4
-            Case &H7F, &H3D, &H3E, &H3C : length = 8             ' INT8, DATETIME, FLT8, MONEY
-            Case &H26, &H68, &H24, &H6D, &H6E, &H6F              ' INTN, BITN, GUID, FLTN, MONEYN, DATETIMN
+            Case &H26, &H68, &H24, &H6F                          ' INTN, BITN, GUID, DATETIMN
                 length = p(pos + 1)
                 pos += 2
-            Case &H6A, &H6C                                      ' DECIMALN, NUMERICN
-                scale = p(pos + 2)
-                length = p(pos + 3)
-                pos += 4
-            Case &H28                                            ' DATEN
-                length = p(pos)
-                pos += 1
-            Case &H29, &H2A, &H2B                                ' TIMEN, DATETIME2N, DATETIMEOFFSETN
-                scale = p(pos)
-                length = p(pos + 1)
-                pos += 2
-            Case &HE7, &HEF, &HA7, &HAF, &HA5, &HAD              ' (N)VARCHAR, (N)CHAR, VARBINARY, BINARY
-                Dim maxLength = BitConverter.ToUInt16(p, pos)
-                pos += If(type = &HA5 OrElse type = &HAD, 2, 7)
-                If maxLength = &HFFFF Then Return Decode(type, ReadPlp(p, pos), 0)
+            Case &HE7, &HEF, &HA7, &HAF                          ' NVARCHAR, NCHAR, VARCHAR, CHAR
+                pos += 7
                 length = BitConverter.ToUInt16(p, pos)
                 pos += 2
                 If length = &HFFFF Then Return DBNull.Value
-            Case &H63, &H23, &H22                                ' NTEXT, TEXT, IMAGE
-                pos += If(type = &H22, 4, 9)
-                length = BitConverter.ToInt32(p, pos)
-                pos += 4
-                If length = -1 Then Return DBNull.Value
             Case Else
                 Throw New NotSupportedException("parameter type 0x" & type.ToString("X2") & " is not supported")
         End Select
         Dim data(length - 1) As Byte
         Array.Copy(p, pos, data, 0, length)
         pos += length
-        If length = 0 AndAlso type < &HA0 AndAlso type <> &H63 AndAlso type <> &H23 AndAlso type <> &H22 Then Return DBNull.Value
-        Return Decode(type, data, scale)
+        If length = 0 AndAlso type < &HA0 Then Return DBNull.Value
+        Return Decode(type, data)
     End Function
 
-    Private Shared Function ReadPlp(p As Byte(), ByRef pos As Integer) As Byte()
-        Dim total = BitConverter.ToUInt64(p, pos)
-        pos += 8
-        If total = ULong.MaxValue Then Return Nothing
-        Dim data As New MemoryStream()
-        Do
-            Dim chunk = BitConverter.ToInt32(p, pos)
-            pos += 4
-            If chunk = 0 Then Exit Do
-            data.Write(p, pos, chunk)
-            pos += chunk
-        Loop
-        Return data.ToArray()
-    End Function
-
-    Private Shared Function Decode(type As Byte, b As Byte(), scale As Integer) As Object
-        If b Is Nothing Then Return DBNull.Value
+    Private Shared Function Decode(type As Byte, b As Byte()) As Object
         Select Case type
-            Case &H30, &H32, &H34, &H38, &H7F, &H26, &H68       ' integers (tinyint is unsigned) and bits
+            Case &H26, &H68                                     ' integers and bits
                 Return LittleEndian(b, 0, b.Length, signed:=b.Length > 1)
             Case &H24
                 Return New Guid(b).ToString("D").ToUpperInvariant()
-            Case &H3B, &H3E, &H6D
-                Return If(b.Length = 4, CDbl(BitConverter.ToSingle(b, 0)), BitConverter.ToDouble(b, 0))
-            Case &H3C, &H7A, &H6E                               ' money: 8 bytes are high then low half
-                If b.Length = 4 Then Return BitConverter.ToInt32(b, 0) / 10000.0
-                Return ((CLng(BitConverter.ToInt32(b, 0)) << 32) Or BitConverter.ToUInt32(b, 4)) / 10000.0
-            Case &H3A, &H3D, &H6F                               ' datetime (days, 1/300 s) or smalldatetime (days, minutes)
+            Case &H6F                                           ' datetime (days, 1/300 s) or smalldatetime (days, minutes)
                 If b.Length = 4 Then Return Stamp(Epoch1900.AddDays(BitConverter.ToUInt16(b, 0)).AddMinutes(BitConverter.ToUInt16(b, 2)))
                 Dim ms = CLng(Math.Round(BitConverter.ToUInt32(b, 4) * 10 / 3.0))
                 Return Stamp(Epoch1900.AddDays(BitConverter.ToInt32(b, 0)).AddTicks(ms * 10000))
-            Case &H6A, &H6C                                     ' sign byte, then the magnitude
-                Dim v = 0.0
-                For i = b.Length - 1 To 1 Step -1
-                    v = v * 256 + b(i)
-                Next
-                Return If(b(0) = 1, 1, -1) * v / Math.Pow(10, scale)
-            Case &H28, &H29, &H2A, &H2B                         ' time in 10^-scale s, date in days since 0001-01-01, offset
-                Dim timeLength = If(type = &H28, 0, If(type = &H2B, b.Length - 5, If(type = &H29, b.Length, b.Length - 3)))
-                Dim t = New TimeSpan(LittleEndian(b, 0, timeLength, signed:=False) * CLng(Math.Pow(10, 7 - scale)))
-                Dim d = If(type = &H29, Epoch1900, Date.MinValue.AddDays(LittleEndian(b, timeLength, 3, signed:=False)))
-                If type = &H2B Then d = d.AddMinutes(BitConverter.ToInt16(b, b.Length - 2))
-                Return Stamp(d.Add(t))
-            Case &HE7, &HEF, &H63
-                Return Encoding.Unicode.GetString(b)
-            Case &HA7, &HAF, &H23
+            Case &HA7, &HAF
                 Return Encoding.Latin1.GetString(b)
             Case Else
-                Return b
+                Return Encoding.Unicode.GetString(b)
         End Select
     End Function
 
