@@ -69,10 +69,10 @@ Public Class clsNetwork
         dc.ColumnName = "IP Address"
         dt.Columns.Add(dc)
 
-        strCurrentIP = System.Net.Dns.GetHostAddresses(strServerName)(0).ToString()
+        strCurrentIP = Array.Find(System.Net.Dns.GetHostAddresses(strServerName), Function(ip) ip.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork).ToString()
         strTemp = Split(strCurrentIP, ".")
 
-        ' A 200 ms ping to the server's first address decides whether to scan at all. With no
+        ' A 200 ms ping to the server's first IPv4 address decides whether to scan at all. With no
         ' reply the result is Nothing, not an empty DataSet.
         If My.Computer.Network.Ping(strCurrentIP, 200) Then
             For i = 1 To 255

@@ -109,11 +109,11 @@ Public Class clsPrinterHelper
 
     Private Sub PrintPageHandler(ByVal sender As Object, ByVal args As PrintPageEventArgs)
 
-        Dim printFont As Font = New Font("Courier New", 9)
-
-        ' Draws all text on one page at 50,50 in default page units (hundredths of an inch).
-        ' HasMorePages is never set, so overflow is cut off.
-        args.Graphics.DrawString(strTextToBePrinted, New Font(printFont, FontStyle.Regular), Brushes.Black, 50, 50)
+        Using printFont As Font = New Font("Courier New", 9), regularFont As New Font(printFont, FontStyle.Regular)
+            ' Draws all text on one page at 50,50 in default page units (hundredths of an inch).
+            ' HasMorePages is never set, so overflow is cut off.
+            args.Graphics.DrawString(strTextToBePrinted, regularFont, Brushes.Black, 50, 50)
+        End Using
 
     End Sub
 End Class

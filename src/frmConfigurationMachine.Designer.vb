@@ -166,14 +166,14 @@ Partial Class frmConfigurationMachine
         Me.DsConfigurationBindingSource.DataSource = Me.DsConfiguration
         Me.DsConfigurationBindingSource.Position = 0
         '
-        'frmConfigurationApplication
+        'frmConfigurationMachine
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(854, 560)
         Me.Controls.Add(Me.SplitContainer1)
-        Me.Name = "frmConfigurationApplication"
-        Me.Text = "Configuration - Application"
+        Me.Name = "frmConfigurationMachine"
+        Me.Text = "Configuration - Machine"
         Me.SplitContainer1.Panel1.ResumeLayout(False)
         Me.SplitContainer1.Panel2.ResumeLayout(False)
         CType(Me.SplitContainer1, System.ComponentModel.ISupportInitialize).EndInit()

@@ -90,7 +90,7 @@ Public Class frmDeliveryView
         Dim filename As String
         If saveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             filename = saveFileDialog1.FileName
-            UltraGridExcelExporter1.Export(dg, filename)
+            UltraGridExcelExporter1.Export(dg, filename, If(Workbook.GetWorkbookFormat(filename), WorkbookFormat.Excel97To2003))
         End If
     End Sub
 #End Region

@@ -20,7 +20,8 @@ Public Class frmMainMenu
         ' every start.
         bgPrintLabel.WorkerSupportsCancellation = True
         ' RunWorkerAsync throws if the worker is still busy. Load and the menu toggle are the only
-        ' callers, and each starts it only when the station becomes a printing station.
+        ' callers, and each starts it only when the station becomes a printing station, after
+        ' bgPrintLabel_Stop has waited for any earlier run to end.
         bgPrintLabel.RunWorkerAsync()
     End Sub
     Private Sub bgPrintLabel_Stop()
@@ -28,9 +29,12 @@ Public Class frmMainMenu
             bgPrintLabel.CancelAsync()
         Catch ex As Exception
         End Try
-        ' CancelAsync only sets a flag. The worker checks it at the end of a pass, so it gets one
-        ' second to notice before it is disposed.
-        Threading.Thread.Sleep(1000)
+        ' CancelAsync only sets a flag. The worker checks it at the end of a pass, so this waits,
+        ' pumping messages for its completion, until that pass has ended.
+        Do While bgPrintLabel.IsBusy
+            Application.DoEvents()
+            Threading.Thread.Sleep(100)
+        Loop
         bgPrintLabel.Dispose()
     End Sub
     ''' <summary>
@@ -84,19 +88,19 @@ Public Class frmMainMenu
 
     Private Sub bgPrintLabel_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgPrintLabel.RunWorkerCompleted
         If e.Error IsNot Nothing Then
+            MessageBox.Show("Print Label - " & e.Error.Message)
         ElseIf e.Cancelled Then
         Else
         End If
     End Sub
 
     ''' <summary>
-    ''' Waits while pumping messages. For example, a start tick of 5000 with a delay of 1000 loops
-    ''' until TickCount reaches 6000.
+    ''' Waits while pumping messages, until lngmSeconds milliseconds have passed.
     ''' </summary>
     Private Sub DelaymSeconds(ByVal lngmSeconds As Long)
         Try
-            Dim startTime As Long = Environment.TickCount
-            Do While startTime + lngmSeconds > Environment.TickCount
+            Dim swDelay As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+            Do While swDelay.ElapsedMilliseconds < lngmSeconds
                 Application.DoEvents()
             Loop
         Catch ex As Exception

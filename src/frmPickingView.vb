@@ -62,7 +62,7 @@ Public Class frmPickingView
         saveFileDialog1.Filter = "Excel files (*.xlsx)|*.xlsx|All files (*.*)|*.*"
         saveFileDialog1.RestoreDirectory = True
         If saveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            UltraGridExcelExporter1.Export(dg, saveFileDialog1.FileName)
+            UltraGridExcelExporter1.Export(dg, saveFileDialog1.FileName, If(Infragistics.Documents.Excel.Workbook.GetWorkbookFormat(saveFileDialog1.FileName), Infragistics.Documents.Excel.WorkbookFormat.Excel97To2003))
         End If
     End Sub
 

@@ -141,20 +141,21 @@ Public Class frmProductView
             ' existing product to update.
             If String.IsNullOrEmpty(Me.ugcpProductID.Text) Then
                 ProductID = Guid.NewGuid()
+                ' Both timestamp arguments take the current local time. The row takes the ID only
+                ' once it is stored, so that OK after a failed insert inserts again.
+                clspProduct.Insert(ProductID, ProductCode, ProductName, ProductDescription, ProductCategory, ProductIsSerial, ProductIsActive, Now(), Now)
                 Me.dg.ActiveRow.Cells("ProductID").Value = ProductID
                 Me.ugcpProductID.Update()
-                ' Both timestamp arguments take the current local time.
-                clspProduct.Insert(ProductID, ProductCode, ProductName, ProductDescription, ProductCategory, ProductIsSerial, ProductIsActive, Now(), Now)
             Else
                 ProductID = New Guid(Me.ugcpProductID.Text)
                 clspProduct.Update(ProductID, ProductCode, ProductName, ProductDescription, ProductCategory, ProductIsSerial, ProductIsActive, Now(), Now)
             End If
-            ' The form is committed and closed only after the save call returns; any exception is
-            ' swallowed and leaves the form open with the user's edits.
+            ' The form is committed and closed only after the save call returns; an exception is
+            ' shown and leaves the form open with the user's edits.
             Me.dgEdit.Close(True)
 
         Catch ex As Exception
-
+            MessageBox.Show("Save Product - " & ex.Message)
         End Try
     End Sub
     Private Sub frmReprintCarton_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -181,7 +182,7 @@ Public Class frmProductView
         saveFileDialog1.RestoreDirectory = True
         If saveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             Dim filenameFull As String : filenameFull = saveFileDialog1.FileName
-            Me.UltraGridExcelExporter1.Export(Me.dg, filenameFull)
+            Me.UltraGridExcelExporter1.Export(Me.dg, filenameFull, If(Infragistics.Documents.Excel.Workbook.GetWorkbookFormat(filenameFull), Infragistics.Documents.Excel.WorkbookFormat.Excel97To2003))
         End If
 
     End Sub

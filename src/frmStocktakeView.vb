@@ -93,7 +93,7 @@ Public Class frmStocktakeView
         If saveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Dim strFilePath As String = saveFileDialog1.FileName
             ' Nothing is written if the dialog is cancelled.
-            UltraGridExcelExporter1.Export(dg, strFilePath)
+            UltraGridExcelExporter1.Export(dg, strFilePath, If(Infragistics.Documents.Excel.Workbook.GetWorkbookFormat(strFilePath), Infragistics.Documents.Excel.WorkbookFormat.Excel97To2003))
         End If
 
     End Sub

@@ -84,9 +84,9 @@ Public Class frmUser
 
                 UserID = Guid.NewGuid
 
+                clspUser.Insert(UserID, user, pswd, isactive)
                 dg.ActiveRow.Cells("UserID").Value = UserID
                 ugcpUserID.Update()
-                clspUser.Insert(UserID, user, pswd, isactive)
 
             Else
                 UserID = New Guid(ugcpUserID.Text)
@@ -97,7 +97,7 @@ Public Class frmUser
             dgEdit.Close(True)
 
         Catch ex As Exception
-
+            MessageBox.Show("Save User - " & ex.Message)
         End Try
     End Sub
 

@@ -19,6 +19,7 @@ Public Class MenuTests
         Dim strName As String = Unique("user")
         Dim strMessage As String = Nothing
         Dim strBlankName As String = Nothing
+        Dim strSaveError As String = Nothing
         Dim objRowID As Object = Nothing
         Using frmMain As New frmMainMenu
             frmMain.Show()
@@ -49,6 +50,7 @@ Public Class MenuTests
                   End Function,
                   Function()
                       frmUsers.ugcpUserName.Text = strName
+                      strSaveError = SaveWithoutDatabase(frmUsers.btnTemplateOk)
                       frmUsers.btnTemplateOk.PerformClick()
                       objRowID = Shown(frmUsers.dg).Cast(Of DataRow).Single(Function(r) CStr(r("UserName")) = strName)("UserID")
                       frmUsers.btnClose.PerformClick()
@@ -57,32 +59,67 @@ Public Class MenuTests
         End Using
         Assert.Equal("Invalid password...", strMessage)
         Assert.Equal("User name can not be blank...", strBlankName)
+        Assert.StartsWith("Save User - ", strSaveError)
         Assert.Equal(clspUser.GetID(strName, "pw"), objRowID)
+    End Sub
+
+    Private Shared Function NewLabel() As Guid
+        NewLabel = Guid.NewGuid
+        Execute("INSERT INTO pLabel (LabelID, LabelCreatedDate, LabelIsPrinted) VALUES (@LabelID, @LabelCreatedDate, @LabelIsPrinted)",
+                New SqlParameter("@LabelID", NewLabel), New SqlParameter("@LabelCreatedDate", Now), New SqlParameter("@LabelIsPrinted", False))
+    End Function
+
+    Private Shared Function IsPrinted(guidLabel As Guid) As Boolean
+        Return clspLabel.GetDataSetSort("LabelID", New SqlParameter("@LabelID", guidLabel), New SqlParameter("@LabelIsPrinted", True)).Tables(0).Rows.Count = 1
+    End Function
+
+    ' Pumps messages until the condition holds or 20 seconds have passed.
+    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+        Dim dtEnd As Date = Now.AddSeconds(20)
+        Do While Now < dtEnd AndAlso Not condition()
+            Application.DoEvents()
+            Threading.Thread.Sleep(100)
+        Loop
     End Sub
 
     <Fact>
     Public Sub PrintingStationPrintsUnprintedLabelsAndMarksThemPrinted()
-        Dim guidLabel As Guid = Guid.NewGuid
-        Execute("INSERT INTO pLabel (LabelID, LabelCreatedDate, LabelIsPrinted) VALUES (@LabelID, @LabelCreatedDate, @LabelIsPrinted)",
-                New SqlParameter("@LabelID", guidLabel), New SqlParameter("@LabelCreatedDate", Now), New SqlParameter("@LabelIsPrinted", False))
+        clsAppConfigSettings.WriteSetting("Printing Station", "False")
+        Dim guidLabel As Guid = NewLabel()
         Dim strDataFile As String = IO.Path.GetTempFileName()
-        clsAppConfigSettings.WriteSetting("csvLabelPath", strDataFile)
+        clsAppConfigSettings.WriteSetting("csvLabelPath", IO.Path.Combine(strDataFile & ".missing", "LabelData.csv"))
         g_strLabelDataFile = strDataFile
         g_strCartonLabel = Unique("carton") & ".btw"
-        g_intDelayTimer = 0
+        g_intDelayTimer = 3000
+        Dim strError As String = Nothing
         Using frmMain As New frmMainMenu
             frmMain.Show()
+            ' A pass that fails shows its error.
+            Drive(Sub()
+                      frmMain.SetPrintingStationToolStripMenuItem.PerformClick()
+                      WaitFor(Function() strError IsNot Nothing)
+                  End Sub,
+                  Function()
+                      strError = TakeMessage()
+                      Return strError IsNot Nothing
+                  End Function)
+            frmMain.SetPrintingStationToolStripMenuItem.PerformClick()
+            clsAppConfigSettings.WriteSetting("csvLabelPath", strDataFile)
             frmMain.SetPrintingStationToolStripMenuItem.PerformClick()
             Assert.Equal("Printing Station", frmMain.lblPrintingStation.Text)
-            Dim dtEnd As Date = Now.AddSeconds(20)
-            Do While Now < dtEnd AndAlso clspLabel.GetDataSetSort("LabelID", New SqlParameter("@LabelID", guidLabel), New SqlParameter("@LabelIsPrinted", True)).Tables(0).Rows.Count = 0
-                Application.DoEvents()
-                Threading.Thread.Sleep(100)
-            Loop
+            ' Disabled while its first pass prints, the station lets the pass end before it turns
+            ' off, and can be set again at once.
             frmMain.SetPrintingStationToolStripMenuItem.PerformClick()
             Assert.Equal("User Station", frmMain.lblPrintingStation.Text)
+            Assert.True(IsPrinted(guidLabel))
+            guidLabel = NewLabel()
+            frmMain.SetPrintingStationToolStripMenuItem.PerformClick()
+            ' Closed while a pass prints, the program lets the pass end.
+            frmMain.Close()
+            Assert.True(IsPrinted(guidLabel))
         End Using
-        Assert.Single(clspLabel.GetDataSetSort("LabelID", New SqlParameter("@LabelID", guidLabel), New SqlParameter("@LabelIsPrinted", True)).Tables(0).Rows)
+        clsAppConfigSettings.WriteSetting("Printing Station", "False")
+        Assert.StartsWith("Print Label - ", strError)
         Assert.Contains(guidLabel.ToString(), IO.File.ReadAllText(strDataFile), StringComparison.OrdinalIgnoreCase)
         Assert.Contains("printed " & g_strCartonLabel, IO.File.ReadAllText(Environment.GetEnvironmentVariable("BARTENDER_LOG")))
     End Sub
@@ -93,24 +130,8 @@ Public Class MenuTests
         IO.File.WriteAllText(strLabel, "")
         Dim strChosen As String = Nothing
         Drive(Sub() strChosen = New clsBartender().FindLabelPath("Select Label", IO.Path.GetTempPath(), "CartonLabel"),
-              Function()
-                  Dim frm As Form = OpenForm("Select Label")
-                  If frm Is Nothing Then Return False
-                  FindCombo(frm).Text = strLabel
-                  FindButton(frm, "Open").PerformClick()
-                  Return True
-              End Function)
+              ChooseFile("Select Label", strLabel, "Open"))
         Assert.Equal(strLabel, strChosen)
         Assert.Equal(strLabel, clsAppConfigSettings.ReadSetting("CartonLabel"))
     End Sub
-
-    ' The file dialog's file name box: its one editable combo box.
-    Private Shared Function FindCombo(ctl As Control) As ComboBox
-        For Each child As Control In ctl.Controls
-            If TypeOf child Is ComboBox AndAlso CType(child, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then Return CType(child, ComboBox)
-            FindCombo = FindCombo(child)
-            If FindCombo IsNot Nothing Then Exit Function
-        Next
-        Return Nothing
-    End Function
 End Class

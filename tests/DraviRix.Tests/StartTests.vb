@@ -52,7 +52,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub UnreachableDatabaseShowsTheRestartScreenThatCancelCloses()
-        clsAppConfigSettings.WriteSetting("ConnectionString", "Data Source=127.0.0.1,1;Initial Catalog=DraviRix;User ID=sa;Password=sa;Connect Timeout=2")
+        clsAppConfigSettings.WriteSetting("ConnectionString", UnreachableDatabase)
         Dim strShown As String = Nothing
         Drive(Sub() mdlStartUp.Main(),
               Function()

@@ -7,6 +7,9 @@ Module TestDatabase
         mdlStartUp.g_strConnectionString = Environment.GetEnvironmentVariable("DRAVIRIX_CONNECTION")
     End Sub
 
+    ' A connection string that reaches no server, for a save that fails.
+    Public Const UnreachableDatabase As String = "Data Source=127.0.0.1,1;Initial Catalog=DraviRix;User ID=sa;Password=sa;Connect Timeout=2"
+
     ' A text that no other test uses, so that each test finds only its own rows.
     Function Unique(strPrefix As String) As String
         Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
@@ -36,6 +39,38 @@ Module TestDatabase
             If TypeOf child Is Button AndAlso child.Text = strText Then Return CType(child, Button)
             FindButton = FindButton(child, strText)
             If FindButton IsNot Nothing Then Exit Function
+        Next
+        Return Nothing
+    End Function
+
+    ' A step that types strFile into the file dialog titled strTitle and presses its strButton.
+    Function ChooseFile(strTitle As String, strFile As String, strButton As String) As Func(Of Boolean)
+        Return Function()
+                   Dim frm As Form = OpenForm(strTitle)
+                   If frm Is Nothing Then Return False
+                   FindCombo(frm).Text = strFile
+                   FindButton(frm, strButton).PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ' Presses a save button while no database can be reached and gives the message shown.
+    Function SaveWithoutDatabase(btnSave As Button) As String
+        mdlStartUp.g_strConnectionString = UnreachableDatabase
+        Drive(Sub() btnSave.PerformClick(),
+              Function()
+                  SaveWithoutDatabase = TakeMessage()
+                  Return SaveWithoutDatabase IsNot Nothing
+              End Function)
+        Connect()
+    End Function
+
+    ' The file dialog's file name box: its one editable combo box.
+    Function FindCombo(ctl As Control) As ComboBox
+        For Each child As Control In ctl.Controls
+            If TypeOf child Is ComboBox AndAlso CType(child, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then Return CType(child, ComboBox)
+            FindCombo = FindCombo(child)
+            If FindCombo IsNot Nothing Then Exit Function
         Next
         Return Nothing
     End Function

@@ -50,6 +50,10 @@ Public Class ViewTests
             frm.dtDateTo.Value = Today
             frm.btnSearch.PerformClick()
             Assert.Equal(strCon & "2", Shown(frm.dg).Cast(Of DataRow).Single()("DeliveryConNumber"))
+            ' Export Excel with the preselected .xlsx filter writes a workbook of that format.
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Unique("delivery") & ".xlsx")
+            Drive(Sub() frm.btnExportExcel.PerformClick(), ChooseFile("Save File Dialog", strFile, "Save"))
+            Assert.Equal(strCon & "2", MiniExcelLibs.MiniExcel.Query(strFile, useHeaderRow:=True).Cast(Of IDictionary(Of String, Object)).Single()("Con Note Number"))
         End Using
     End Sub
 
@@ -81,6 +85,7 @@ Public Class ViewTests
         Dim strCode As String = Unique("BC")
         clspProduct.Insert(strCode & "X", "Other", "Box", "Cat", False, True, Now, Now)
         Dim strMessage As String = Nothing
+        Dim strSaveError As String = Nothing
         Using frm As New frmProductView
             frm.Show()
             frm.txtBarcode.Text = strCode
@@ -101,10 +106,12 @@ Public Class ViewTests
                   End Function,
                   Function()
                       frm.ugcpProductName.Text = "New"
+                      strSaveError = SaveWithoutDatabase(frm.btnTemplateOk)
                       frm.btnTemplateOk.PerformClick()
                       Return True
                   End Function)
             Assert.Equal("Prodcut name  can not be blank...", strMessage)
+            Assert.StartsWith("Save Product - ", strSaveError)
             Dim drNew As DataRow = Shown(frm.dg).Cast(Of DataRow).Single(Function(r) CStr(r("ProductCode")) = strCode & "N")
             Assert.Equal(clspProduct.GetProductIDByBarcode(strCode & "N"), drNew("ProductID"))
             frm.btnSearch.PerformClick()
