@@ -35,7 +35,7 @@ Public Class clsPrinterHelper
 
     End Function
 
-    Public Shared Sub PrintLabelFromTextFile_1( _
+    Public Shared Sub PrintLabelFromTextFile( _
         ByVal strDataToPrint As String, _
         ByVal strPrintPort As String)
         Dim myProcess As New Process
@@ -73,7 +73,7 @@ Public Class clsPrinterHelper
             MessageBox.Show("PrintLabelFromTextFile - " & ex.Message & " FILE " & strFileToPrint)
         End Try
     End Sub
-    Public Shared Sub PrintLabelThroughCommport_1( _
+    Public Shared Sub PrintLabelThroughCommport( _
         ByVal strDataToPrint As String, _
         ByVal strPrintPort As String)
         Using prtPrintLabelData As SerialPort = My.Computer.Ports.OpenSerialPort(strPrintPort)

@@ -4,7 +4,7 @@ Public Class frmConfigurationMachine
 
     End Sub
 
-    Private Sub frmConfigurationApplication_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmConfigurationMachine_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Load runs after InitializeComponent, so this 60 overrides the designer's splitter
         ' distance of 61.

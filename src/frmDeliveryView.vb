@@ -42,7 +42,7 @@ Public Class frmDeliveryView
 
 #Region "Form Load"
 
-    Private Sub frmReprintCarton_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDeliveryView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SplitContainer1.SplitterDistance = 120
         ' Setting Checked to False may not raise CheckStateChanged if it is already False, so the
         ' pickers are disabled directly below.

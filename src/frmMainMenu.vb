@@ -246,7 +246,7 @@ Public Class frmMainMenu
     ''' Runs on every Resize. The child's state is toggled to force a redraw. Errors are swallowed,
     ''' including when no child form exists yet.
     ''' </summary>
-    Private Sub frmMainMenu_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmMainMenu_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         Try
             If Me.WindowState = FormWindowState.Normal Then Me.CenterToScreen()
             frm.WindowState = FormWindowState.Normal

@@ -158,7 +158,7 @@ Public Class frmProductView
             MessageBox.Show("Save Product - " & ex.Message)
         End Try
     End Sub
-    Private Sub frmReprintCarton_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmProductView_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.SplitContainer1.SplitterDistance = 120
         ' The first load uses the designer defaults, so only the active-flag filter is set.
         Populate_dg()

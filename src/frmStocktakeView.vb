@@ -51,7 +51,7 @@ Public Class frmStocktakeView
         End If
     End Sub
 
-    Private Sub frmReprintCarton_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmStocktakeView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This overrides the designer value of 121.
         SplitContainer1.SplitterDistance = 120
         ' Checked may already be False, so CheckStateChanged might not fire. The pickers are
