@@ -23,7 +23,6 @@ Public Class clsNetwork
         Dim blnFound As Boolean
         Dim strReturnString As String = ""
         Dim addresses() As System.Net.IPAddress
-        strIPNumber = ""
         blnFound = False
         Try
             strHostName = System.Net.Dns.GetHostName

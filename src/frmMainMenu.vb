@@ -58,9 +58,8 @@ Public Class frmMainMenu
                 booOneFileInUse = True
             End If
             If booOneFileInUse Then
-                Dim dts As New DataSet
                 ' Fetches labels with LabelIsPrinted = False, oldest LabelCreatedDate first.
-                dts = clspLabel.GetDataSetSort("LabelCreatedDate", New SqlParameter() {New SqlParameter("@LabelIsPrinted", False)})
+                Dim dts As DataSet = clspLabel.GetDataSetSort("LabelCreatedDate", New SqlParameter() {New SqlParameter("@LabelIsPrinted", False)})
                 If dts.Tables(0).Rows.Count > 0 Then
                     ' These columns are added empty so the table carries them when it is handed to
                     ' PrintBulkLabels.
@@ -68,8 +67,7 @@ Public Class frmMainMenu
                     dts.Tables(0).Columns.Add("ProductDescription")
                     dts.Tables(0).Columns.Add("PickingSerialNumber")
                     dts.Tables(0).Columns.Add("PickingQuantity")
-                    Dim objPrintLabel As New clsPrintLabel
-                    objPrintLabel.PrintBulkLabels(dts, g_strCartonLabel)
+                    clsPrintLabel.PrintBulkLabels(dts, g_strCartonLabel)
                     ' Waits g_intDelayTimer milliseconds after printing before the dataset is
                     ' written back through clspLabel.Update.
                     DelaymSeconds(g_intDelayTimer)

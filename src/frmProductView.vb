@@ -109,7 +109,6 @@ Public Class frmProductView
         Dim ProductIsSerial As Boolean
         Dim ProductIsActive As Boolean
 
-        ProductID = New Guid
         ProductCode = Me.ugcpProductCode.Text
         ProductName = Me.ugcpProductName.Text
         ProductDescription = Me.ugcpProductDescription.Text
@@ -181,7 +180,7 @@ Public Class frmProductView
         saveFileDialog1.FilterIndex = 2
         saveFileDialog1.RestoreDirectory = True
         If saveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-            Dim filenameFull As String : filenameFull = saveFileDialog1.FileName
+            Dim filenameFull As String = saveFileDialog1.FileName
             Me.UltraGridExcelExporter1.Export(Me.dg, filenameFull, If(Infragistics.Documents.Excel.Workbook.GetWorkbookFormat(filenameFull), Infragistics.Documents.Excel.WorkbookFormat.Excel97To2003))
         End If
 

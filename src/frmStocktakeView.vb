@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Public Class frmStocktakeView
 
     Private Sub Populate_dg()
-        Dim ds As DataSet = clspPicking.GetDataSetOrderGroup(txtLocation.Text, txtProductNumber.Text, txtSerialNumber.Text, chkSearchDate.Checked, CDate(dtDateFrom.Value), CDate(dtDateTo.Value))
+        Dim ds As DataSet
         ' Both dates are read on every call, even while the date filter is off, so the pickers
         ' must always hold a value. Load sets them to Now for that reason.
         ds = clspStocktake.GetDataSet(txtLocation.Text, txtProductNumber.Text, txtSerialNumber.Text, chkSearchDate.Checked, CDate(dtDateFrom.Value), CDate(dtDateTo.Value))

@@ -65,7 +65,6 @@ Public Class frmUser
 
         Dim isactive As Boolean
 
-        UserID = Nothing
         user = ugcpUserName.Text
         pswd = ugcpUserPassword.Text
         isactive = ugcpUserIsActive.Text
